@@ -355,7 +355,7 @@ Public Class AddStudent
                     Exit Sub
                 End If
 
-                Dim strcon As String = "Provider = Microsoft.Jet.OLEDB.4.0; Data Source=F:\Inetpub\wwwroot\ValraTia\QuarinorAcademy\bucacad.mdb"
+                Dim strcon As String = ConfigurationManager.AppSettings("StudentRecords")
                 Dim sqlIns As String = "INSERT INTO STUDENT ( STU_ID, STU_FNAME, STU_LNAME, STU_ADDRESS, STU_ZIP_CODE, STU_PHONE, STU_DOB, STU_GUARDIAN_NAME, STU_HIGH_SCHOOL_ENTRY, STU_CLASS, STU_WORK_PROGRAM, STU_CHILD, STU_NURSERY, STU_ENTRY_DATE )" & _
                                       " VALUES ( ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ? );"
 

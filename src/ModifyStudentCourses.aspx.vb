@@ -130,10 +130,10 @@ Public Class ModifyStudentCourses
     Private Sub BindData()
         Dim searchkey As String = Request.Cookies("Search")("SearchKey")
         Dim StuName_ConnectionString As String
-        StuName_ConnectionString = "Provider = Microsoft.Jet.OLEDB.4.0; Data Source=F:\Inetpub\wwwroot\ValraTia\EvtaTro\meltaro.mdb"
+        StuName_ConnectionString = ConfigurationManager.AppSettings("StudentRecords")
 
         Dim Record_ConnectionString As String
-        Record_ConnectionString = "Provider = Microsoft.Jet.OLEDB.4.0; Data Source=F:\Inetpub\wwwroot\ValraTia\EvtaTro\meltaro.mdb"
+        Record_ConnectionString = ConfigurationManager.AppSettings("StudentRecords")
 
         Dim Student_Name_DBCommand As String
         Student_Name_DBCommand = "SELECT * FROM STUDENT WHERE STU_ID=?"

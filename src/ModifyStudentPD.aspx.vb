@@ -112,7 +112,7 @@ End Sub
 
         Dim StrConnectionString As String
         Dim StrSQL As String
-        StrConnectionString = "Provider = Microsoft.Jet.OLEDB.4.0; Data Source=F:\Inetpub\wwwroot\ValraTia\QuarinorAcademy\bucacad.mdb"
+        StrConnectionString = ConfigurationManager.AppSettings("StudentRecords")
         StrSQL = "SELECT * FROM STUDENT WHERE STU_ID=?"
         Conn = New System.Data.OleDb.OleDbConnection(StrConnectionString)
         MyDataAdapter = New System.Data.OleDb.OleDbDataAdapter(StrSQL, Conn)
@@ -353,7 +353,7 @@ End Sub
             Dim StrConnectionString As String
             Dim StrSQL As String
 
-            StrConnectionString = "Provider = Microsoft.Jet.OLEDB.4.0; Data Source=F:\Inetpub\wwwroot\ValraTia\QuarinorAcademy\bucacad.mdb"
+            StrConnectionString = ConfigurationManager.AppSettings("StudentRecords")
             StrSQL = "SELECT * FROM STUDENT WHERE STU_ID=?"
             Conn = New System.Data.OleDb.OleDbConnection(StrConnectionString)
             MyDataAdapter = New System.Data.OleDb.OleDbDataAdapter(StrSQL, Conn)
@@ -481,7 +481,7 @@ End Sub
             Exit Sub
         End If
 
-        StrConnectionString = "Provider = Microsoft.Jet.OLEDB.4.0; Data Source=F:\Inetpub\wwwroot\ValraTia\QuarinorAcademy\bucacad.mdb"
+        StrConnectionString = ConfigurationManager.AppSettings("StudentRecords")
 
         StrSQL = "UPDATE STUDENT SET " _
                 & "STU_FNAME=?, " _

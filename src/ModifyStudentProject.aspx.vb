@@ -102,7 +102,7 @@ Public Class ModifyStudentProject
             Response.Redirect("ModifyStudentSelectDiff.aspx")
         End Try
 
-        strCon = "Provider = Microsoft.Jet.OLEDB.4.0; " & "Data Source=F:\Inetpub\wwwroot\ValraTia\EvtaTro\meltaro.mdb"
+        strCon = ConfigurationManager.AppSettings("StudentRecords")
         strSQL = "SELECT PROJECT.STU_ID, PROJECT.PROJ_ID, PROJECT.PROJ_DATE, PROJECT.PASS, " & _
                 "PROJECTNAME.PROJ_NAME FROM PROJECT, PROJECTNAME WHERE PROJECT.PROJ_ID=" & _
                 "PROJECTNAME.PROJ_ID AND PROJECT.STU_ID=?"
@@ -170,7 +170,7 @@ Public Class ModifyStudentProject
         DDLCourses.DataBind()
 
         ' Connect to the database
-        strCon = "Provider = Microsoft.Jet.OLEDB.4.0; " & "Data Source=F:\Inetpub\wwwroot\ValraTia\EvtaTro\meltaro.mdb"
+        strCon = ConfigurationManager.AppSettings("StudentRecords")
 
         ' Prepare SQL
         strSQL = "SELECT * FROM STUDENT WHERE STU_ID=?"
@@ -201,7 +201,7 @@ Public Class ModifyStudentProject
 
         Dim strCon As String
 
-        strCon = "Provider = Microsoft.Jet.OLEDB.4.0; " & "Data Source=F:\Inetpub\wwwroot\ValraTia\EvtaTro\meltaro.mdb"
+        strCon = ConfigurationManager.AppSettings("StudentRecords")
 
         ' Get the Search Key
         Dim strSTU_ID As String
@@ -301,7 +301,7 @@ Public Class ModifyStudentProject
 
         Dim strCon As String
 
-        strCon = "Provider = Microsoft.Jet.OLEDB.4.0; " & "Data Source=F:\Inetpub\wwwroot\ValraTia\EvtaTro\meltaro.mdb"
+        strCon = ConfigurationManager.AppSettings("StudentRecords")
 
         ' Prepare SQL
         Dim strSQL2 As String = "SELECT PROJ_ID, PROJ_NAME FROM PROJECTNAME WHERE PROJ_NAME=?"

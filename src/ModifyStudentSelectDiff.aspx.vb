@@ -56,7 +56,7 @@ Public Class ModifyStudentSelectDiff
         Dim i As Integer
         Dim Items As ArrayList
 
-        DBConn = "Provider = Microsoft.Jet.OLEDB.4.0; Data Source=F:\Inetpub\wwwroot\ValraTia\QuarinorAcademy\bucacad.mdb"
+        DBConn = ConfigurationManager.AppSettings("StudentRecords")
         Conn = New OleDb.OleDbConnection(DBConn)
 
         Cmd = "SELECT STU_ID, STU_FNAME, STU_LNAME FROM STUDENT"
@@ -223,7 +223,7 @@ Public Class ModifyStudentSelectDiff
             'Check if it matches the right number pattern
             If Str.IsMatch(txtStudentID.Text) = False Then Return False       'Notice exits function when entry fails validation.
 
-            DBConn = "Provider = Microsoft.Jet.OLEDB.4.0; Data Source=F:\Inetpub\wwwroot\ValraTia\QuarinorAcademy\bucacad.mdb"
+            DBConn = ConfigurationManager.AppSettings("StudentRecords")
 
             Cmd = "SELECT * FROM STUDENT WHERE STU_ID=?"
             Conn = New OleDb.OleDbConnection(DBConn)

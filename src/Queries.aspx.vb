@@ -103,7 +103,7 @@ Public Class Queries
             Dim dtView As DataView
 
 
-            myConn = New OleDbConnection("Provider = Microsoft.Jet.OLEDB.4.0; Data Source=F:\Inetpub\wwwroot\ValraTia\EvtaTro\meltaro.mdb")
+            myConn = New OleDbConnection(ConfigurationManager.AppSettings("StudentRecords"))
             myCmd = New OleDbCommand("SELECT CRS_NAME FROM COURSES", myConn)
 
             mdAdapter = New OleDbDataAdapter(myCmd)

@@ -36,7 +36,7 @@ Public Class QueriesResult : Inherits System.Web.UI.Page
         ' Sorting fixes the order in which conditions and "?" placeholders are appended.
         SortedSearchKeys.Sort()
 
-        Dim provider As String = "Provider = Microsoft.Jet.OLEDB.4.0; Data Source=F:\Inetpub\wwwroot\ValraTia\EvtaTro\meltaro.mdb"
+        Dim provider As String = ConfigurationManager.AppSettings("StudentRecords")
 
         Dim sqlString As String = "SELECT * FROM (STUDENT INNER JOIN CLASS ON STUDENT.STU_ID = CLASS.STU_ID_CLS) INNER JOIN COURSES ON CLASS.CRS_ID = COURSES.CRS_ID WHERE "
 

@@ -19,7 +19,7 @@ Public Class Registeration
     Inherits System.Web.UI.Page
 
     'declaring variables
-    Dim objConn As New OleDbConnection("Provider=Microsoft.Jet.OleDb.4.0;Data Source=F:\Inetpub\wwwroot\ValraTia\EvtaTro\LoginRecords.mdb")
+    Dim objConn As New OleDbConnection(ConfigurationManager.AppSettings("LoginRecords"))
     Dim objCmd As OleDbCommand
     Dim sqlCmd As String
     Dim objRng As New RNGCryptoServiceProvider()

@@ -13,7 +13,7 @@ Imports System.Security
 Public Class login
     Inherits System.Web.UI.Page
 
-    Dim objConn As New OleDbConnection("Provider=Microsoft.Jet.OleDb.4.0;Data Source=F:\Inetpub\wwwroot\ValraTia\EvtaTro\LoginRecords.mdb")
+    Dim objConn As New OleDbConnection(ConfigurationManager.AppSettings("LoginRecords"))
 
     Dim objCmd As OleDbCommand
     Dim objDR As OleDbDataReader

@@ -1,0 +1,1 @@
+CREATE TABLE Users (Username TEXT PRIMARY KEY, Salt TEXT, Pass TEXT, Email TEXT);
