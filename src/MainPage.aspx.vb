@@ -39,6 +39,6 @@ Public Class MainPage
     End Sub
 
     Private Sub BtnAddNewStudent_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnAddNewStudent.Click
-        Response.Redirect("????.aspx")
+        Response.Redirect("AddStudent.aspx")
     End Sub
 End Class

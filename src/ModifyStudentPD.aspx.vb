@@ -364,6 +364,9 @@ End Sub
 
             lblModifyInfo.Text = "Modifying " & MyDataView(0).Item(1) & " " & MyDataView(0).Item(2) & " - " & MyDataView(0).Item(0) & "."
             Response.Cookies("Search")("SearchKey") = MyDataView(0).Item(0)
+            ' Mono does not copy a response cookie into Request.Cookies as ASP.NET does, and the
+            ' reload below reads the key from there.
+            Request.Cookies.Set(Response.Cookies("Search"))
             BtnStudentRecord_Click(e, e)
 
         Catch ex As Exception
@@ -526,5 +529,11 @@ End Sub
 
     End Sub
     Private Sub BtnDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnDelete.Click
+        Dim DelDBCmd As New System.Data.OleDb.OleDbCommand("DELETE FROM STUDENT WHERE STU_ID=?", New System.Data.OleDb.OleDbConnection(ConfigurationManager.AppSettings("StudentRecords")))
+        DelDBCmd.Parameters.Add(New System.Data.OleDb.OleDbParameter("@STU_ID", TxtStudentID.Text))
+        DelDBCmd.Connection.Open()
+        DelDBCmd.ExecuteNonQuery()
+        DelDBCmd.Connection.Close()
+        lblDelete.Text = "Student " & TxtStudentID.Text & " has been deleted."
     End Sub
 End Class

@@ -103,10 +103,10 @@ Public Class Navigation
         Dim Link As String
         Dim SearchPage As String
         SearchPage = "Queries.aspx"
-        ' frames(2) is the third frame of the parent frameset, counting from zero, and is the
+        ' frames[2] is the third frame of the parent frameset, counting from zero, and is the
         ' content frame. The cookie goes out in this same response, so the browser holds it before
         ' the script asks for the new page.
-        Link = "<script language='javascript'>window.parent.frames(2).location='" + SearchPage + "';</script>"
+        Link = "<script language='javascript'>window.parent.frames[2].location='" + SearchPage + "';</script>"
 
         ' Every handler registers under the same "FrameScript" key. A second registration with
         ' that key in one request is ignored, so only one frame load can happen per postback.
@@ -126,7 +126,7 @@ Public Class Navigation
         Dim SearchPage As String
 
         SearchPage = "Queries.aspx"
-        Link = "<script language='javascript'>window.parent.frames(2).location='" + SearchPage + "';</script>"
+        Link = "<script language='javascript'>window.parent.frames[2].location='" + SearchPage + "';</script>"
 
         Page.RegisterStartupScript("FrameScript", Link)
 
@@ -155,7 +155,7 @@ Public Class Navigation
         Dim SearchPage As String
 
         SearchPage = "Queries.aspx"
-        Link = "<script language='javascript'>window.parent.frames(2).location='" + SearchPage + "';</script>"
+        Link = "<script language='javascript'>window.parent.frames[2].location='" + SearchPage + "';</script>"
 
         Page.RegisterStartupScript("FrameScript", Link)
 
@@ -175,8 +175,8 @@ Public Class Navigation
         Response.Cookies("Track")("Actvie_Inactive") = AI
         Dim Link As String
         Dim SearchPage As String
-        SearchPage = "BoogleSearch.aspx"
-        Link = "<script language='javascript'>window.parent.frames(2).location='" + SearchPage + "';</script>"
+        SearchPage = "ModifyStudentSelectDiff.aspx"
+        Link = "<script language='javascript'>window.parent.frames[2].location='" + SearchPage + "';</script>"
 
         Page.RegisterStartupScript("FrameScript", Link)
 
@@ -192,8 +192,8 @@ Public Class Navigation
         Response.Cookies("Track")("Actvie_Inactive") = AI
         Dim Link As String
         Dim SearchPage As String
-        SearchPage = "BoogleSearch.aspx"
-        Link = "<script language='javascript'>window.parent.frames(2).location='" + SearchPage + "';</script>"
+        SearchPage = "ModifyStudentSelectDiff.aspx"
+        Link = "<script language='javascript'>window.parent.frames[2].location='" + SearchPage + "';</script>"
 
         Page.RegisterStartupScript("FrameScript", Link)
 
@@ -209,8 +209,8 @@ Public Class Navigation
         Response.Cookies("Track")("Actvie_Inactive") = AI
         Dim Link As String
         Dim SearchPage As String
-        SearchPage = "BoogleSearch.aspx"
-        Link = "<script language='javascript'>window.parent.frames(2).location='" + SearchPage + "';</script>"
+        SearchPage = "ModifyStudentSelectDiff.aspx"
+        Link = "<script language='javascript'>window.parent.frames[2].location='" + SearchPage + "';</script>"
 
         Page.RegisterStartupScript("FrameScript", Link)
 
@@ -236,7 +236,7 @@ Public Class Navigation
         Dim SearchPage As String
 
         SearchPage = "MainPage.aspx"
-        Link = "<script language='javascript'>window.parent.frames(2).location='" + SearchPage + "';</script>"
+        Link = "<script language='javascript'>window.parent.frames[2].location='" + SearchPage + "';</script>"
 
         Page.RegisterStartupScript("FrameScript", Link)
     End Sub
@@ -263,7 +263,7 @@ Public Class Navigation
         ' The path is relative to this page's folder and points one level up. Only the content
         ' frame navigates, so this menu frame is not replaced.
         LoginPage = "../login.aspx"
-        Link = "<script language='javascript'>window.parent.frames(2).location='" + LoginPage + "';</script>"
+        Link = "<script language='javascript'>window.parent.frames[2].location='" + LoginPage + "';</script>"
         Page.RegisterStartupScript("FrameScript", Link)
 
     End Sub
@@ -284,7 +284,7 @@ Public Class Navigation
         Dim Link As String
         Dim CurrentPage As String
         CurrentPage = "Select"
-        Link = "<script language='javascript'>window.parent.frames(2).location='" + CurrentPage + "';</script>"
+        Link = "<script language='javascript'>window.parent.frames[2].location='" + CurrentPage + "';</script>"
 
         Page.RegisterStartupScript("FrameScript", Link)
     End Sub
@@ -311,7 +311,7 @@ Public Class Navigation
         Dim Link As String
         Dim LoginPage As String
         LoginPage = "AddModifyStudent.aspx"
-        Link = "<script language='javascript'>window.parent.frames(2).location='" + LoginPage + "';</script>"
+        Link = "<script language='javascript'>window.parent.frames[2].location='" + LoginPage + "';</script>"
         Page.RegisterStartupScript("FrameScript", Link)
     End Sub
 
@@ -320,7 +320,7 @@ Public Class Navigation
         Dim Link As String
         Dim LoginPage As String
         LoginPage = "ModifyStudentProject.aspx"
-        Link = "<script language='javascript'>window.parent.frames(2).location='" + LoginPage + "';</script>"
+        Link = "<script language='javascript'>window.parent.frames[2].location='" + LoginPage + "';</script>"
         Page.RegisterStartupScript("FrameScript", Link)
     End Sub
 
@@ -330,7 +330,7 @@ Public Class Navigation
         Dim Link As String
         Dim BirthdayPage As String
         BirthdayPage = "Birthday.aspx"
-        Link = "<script language='javascript'>window.parent.frames(2).location='" + BirthdayPage + "';</script>"
+        Link = "<script language='javascript'>window.parent.frames[2].location='" + BirthdayPage + "';</script>"
         Page.RegisterStartupScript("FrameScript", Link)
     End Sub
 

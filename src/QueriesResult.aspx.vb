@@ -205,7 +205,7 @@ Public Class QueriesResult : Inherits System.Web.UI.Page
     ''' </summary>
     Public Sub ItemCommand(ByVal sender As Object, ByVal e As System.Web.UI.WebControls.CommandEventArgs)
         Response.Cookies("Search")("SearchKey") = e.CommandArgument
-        Response.Redirect("DetailPage.aspx")
+        Response.Redirect("ModifyStudentInfo.aspx")
     End Sub
 
 End Class

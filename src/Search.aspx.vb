@@ -83,7 +83,7 @@ Public Class Search
         Response.Cookies("Track").Expires = DateTime.Today.AddDays(1)
         'now to see if we are doing a individual or group search
         If Request.Cookies("Track")("TypeOneSearch") = "IndividualSearch" Then
-            Response.Redirect("BoogleSearch.aspx")
+            Response.Redirect("ModifyStudentSelectDiff.aspx")
         ElseIf Request.Cookies("Track")("TypeOneSearch") = "GroupSearch" Then
             Response.Redirect("Queries.aspx")
         End If
@@ -95,7 +95,7 @@ Public Class Search
         Response.Cookies("Track").Expires = DateTime.Today.AddDays(1)
         'now to see if we are doing a individual or group search
         If Request.Cookies("Track")("TypeOneSearch") = "IndividualSearch" Then
-            Response.Redirect("BoogleSearch.aspx")
+            Response.Redirect("ModifyStudentSelectDiff.aspx")
         ElseIf Request.Cookies("Track")("TypeOneSearch") = "GroupSearch" Then
             Response.Redirect("Queries.aspx")
         End If
@@ -107,7 +107,7 @@ Public Class Search
         Response.Cookies("Track").Expires = DateTime.Today.AddDays(1)
         'now to see if we are doing a individual or group search
         If Request.Cookies("Track")("TypeOneSearch") = "IndividualSearch" Then
-            Response.Redirect("BoogleSearch.aspx")
+            Response.Redirect("ModifyStudentSelectDiff.aspx")
         ElseIf Request.Cookies("Track")("TypeOneSearch") = "GroupSearch" Then
             Response.Redirect("Queries.aspx")
         End If
