@@ -5,11 +5,8 @@
 Public Class AddStudentClass
     Inherits System.Web.UI.Page
 
-    Protected WithEvents lblTitle As System.Web.UI.WebControls.Label
     Protected WithEvents lblStudent As System.Web.UI.WebControls.Label
-    Protected WithEvents lblCourse As System.Web.UI.WebControls.Label
     Protected WithEvents DDLCourses As System.Web.UI.WebControls.DropDownList
-    Protected WithEvents lblDateCRS As System.Web.UI.WebControls.Label
     Protected WithEvents TxtCRSDate As System.Web.UI.WebControls.TextBox
     Protected WithEvents CheckBoxPassed As System.Web.UI.WebControls.CheckBox
     Protected WithEvents BtnAddCLS As System.Web.UI.WebControls.Button
