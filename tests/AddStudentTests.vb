@@ -74,11 +74,8 @@ Public Class AddStudentTests
         Assert.Contains("<td>5001</td><td>T5 Chemistry</td><td>5/1/2021</td><td>True</td>", b.Page)
         Assert.Contains("<td>5002</td><td>T5 Drama</td><td>6/1/2021</td><td>False</td>", b.Page)
 
-        b.Get("EvtaTro/SelectSearch.aspx")
-        b.Post("BtnGroupSearch=Group")
-        b.Post("__EVENTTARGET=LinkAllStudents")
-        b.Post("__EVENTTARGET=LeftListBox", "LeftListBox=Courses Passed")
-        b.Post("__EVENTTARGET=MidListBox", "MidListBox=T5 Chemistry")
+        b.OpenGroupSearch("All")
+        b.Pick("Courses Passed>T5 Chemistry")
         b.Post("BtnGoogleIt=Search")
         Assert.Equal("The search found 1 result(s).", b.Text("lblResult"))
         Assert.Contains("<td>920000001</td>", b.Page)

@@ -33,6 +33,20 @@ Public Class Browser
         Return b
     End Function
 
+    ''' <summary>Opens the group search for "All", "Active" or "Inactive" students.</summary>
+    Public Sub OpenGroupSearch(ByVal status As String)
+        [Get]("EvtaTro/SelectSearch.aspx")
+        Post("BtnGroupSearch=Group")
+        Post("__EVENTTARGET=Link" & status & "Students")
+    End Sub
+
+    ''' <summary>Picks "category>item" from the group search's lists.</summary>
+    Public Sub Pick(ByVal choice As String)
+        Dim parts = choice.Split(">"c)
+        Post("__EVENTTARGET=LeftListBox", "LeftListBox=" & parts(0))
+        If parts.Length > 1 Then Post("__EVENTTARGET=MidListBox", "MidListBox=" & parts(1))
+    End Sub
+
     Public Function [Get](ByVal path As String) As String
         Return Send(New Uri(Root, path), Nothing)
     End Function

@@ -11,33 +11,19 @@ Public Class GroupSearchTests
                     "(910000002, 4002, '1/1/2020', 1), (910000003, 4001, '1/1/2020', 1)")
     End Sub
 
-    ''' <summary>Opens the group search for "All", "Active" or "Inactive" students.</summary>
-    Private Sub Open(ByVal status As String)
-        b.Get("EvtaTro/SelectSearch.aspx")
-        b.Post("BtnGroupSearch=Group")
-        b.Post("__EVENTTARGET=Link" & status & "Students")
-    End Sub
-
-    ''' <summary>Picks "category>item" from the lists.</summary>
-    Private Sub Pick(ByVal choice As String)
-        Dim parts = choice.Split(">"c)
-        b.Post("__EVENTTARGET=LeftListBox", "LeftListBox=" & parts(0))
-        If parts.Length > 1 Then b.Post("__EVENTTARGET=MidListBox", "MidListBox=" & parts(1))
-    End Sub
-
     <Fact>
     Public Sub PickingCategoriesAndItemsBuildsTheCriteriaList()
-        Open("All")
-        Pick("Courses Passed>T4 Biology")
+        b.OpenGroupSearch("All")
+        b.Pick("Courses Passed>T4 Biology")
         Dim courses = b.Options("MidListBox")
         Assert.Equal(courses.OrderBy(Function(c) c, StringComparer.Ordinal), courses)
         Assert.Contains("T4 Algebra", courses)
-        Pick("Courses Needed>T4 Algebra")
-        Pick("Academic Documents")
+        b.Pick("Courses Needed>T4 Algebra")
+        b.Pick("Academic Documents")
         Assert.Equal({"Special Education", "Enrolled in work program", "Have children", "School Nursery"}, b.Options("MidListBox"))
-        Pick("TAKS>TAKS 9 Passed")
+        b.Pick("TAKS>TAKS 9 Passed")
         Assert.Equal(6, b.Options("MidListBox").Count)
-        Pick("Grade Level")
+        b.Pick("Grade Level")
         Assert.Equal(4, b.Options("MidListBox").Count)
         Assert.Equal({"Passed T4 Biology", "Need T4 Algebra", "TAKS 9 Passed"}, b.Options("RightListBox"))
 
@@ -52,9 +38,9 @@ Public Class GroupSearchTests
     <InlineData("You can only choose TAKS selection<br>or grade level, but not both.", "TAKS>TAKS 10 Passed", "Grade Level>Show 9th grade level")>
     <InlineData("Please select a group to search.")>
     Public Sub SearchIsRefusedForTaksWithGradeOrNothingChosen(ByVal message As String, ByVal ParamArray choices() As String)
-        Open("All")
+        b.OpenGroupSearch("All")
         For Each choice In choices
-            Pick(choice)
+            b.Pick(choice)
         Next
         b.Post("BtnGoogleIt=Search")
         Assert.Equal("/EvtaTro/Queries.aspx", b.Url.AbsolutePath)
@@ -75,9 +61,9 @@ Public Class GroupSearchTests
     <InlineData("All", "910000003", "Courses Passed>T4 Biology", "Academic Documents>Special Education")>
     <InlineData("Inactive", "", "Courses Passed>T4 Algebra")>
     Public Sub SearchFindsTheStudentsThatMatch(ByVal status As String, ByVal expected As String, ByVal ParamArray choices() As String)
-        Open(status)
+        b.OpenGroupSearch(status)
         For Each choice In choices
-            Pick(choice)
+            b.Pick(choice)
         Next
         b.Post("BtnGoogleIt=Search")
         Assert.Equal("/EvtaTro/QueriesResult.aspx", b.Url.AbsolutePath)
@@ -93,8 +79,8 @@ Public Class GroupSearchTests
 
     <Fact>
     Public Sub ResultLinkOpensTheStudentsRecord()
-        Open("All")
-        Pick("Courses Passed>T4 Biology")
+        b.OpenGroupSearch("All")
+        b.Pick("Courses Passed>T4 Biology")
         b.Post("BtnGoogleIt=Search")
         Dim link = Regex.Match(b.Page, "__doPostBack\(&#39;([^&]+)&#39;,&#39;&#39;\)"">Details</a>\s*</td><td>910000003<").Groups(1).Value
         b.Post("__EVENTTARGET=" & link)
