@@ -70,14 +70,18 @@ Namespace Global.System.Data.OleDb
             Return command
         End Function
 
+        ' Each SQLite command is disposed once it has run: its prepared statements would otherwise
+        ' keep the file open after the connection is closed, until the garbage collector runs.
         Public Function ExecuteNonQuery() As Integer
-            Return ToSqlite().ExecuteNonQuery()
+            Using command As SqliteCommand = ToSqlite()
+                Return command.ExecuteNonQuery()
+            End Using
         End Function
 
         ' The rows are read at once, so no statement stays open on the file.
         Public Function ExecuteReader() As OleDbDataReader
             Dim table As New DataTable
-            Using reader As SqliteDataReader = ToSqlite().ExecuteReader()
+            Using command As SqliteCommand = ToSqlite(), reader As SqliteDataReader = command.ExecuteReader()
                 table.Load(reader)
             End Using
             Return New OleDbDataReader(table)
@@ -116,11 +120,15 @@ Namespace Global.System.Data.OleDb
         End Sub
 
         Public Function Fill(ByVal dataSet As DataSet) As Integer
-            Return New SqliteDataAdapter(SelectCommand.ToSqlite()).Fill(dataSet)
+            Using command As SqliteCommand = SelectCommand.ToSqlite()
+                Return New SqliteDataAdapter(command).Fill(dataSet)
+            End Using
         End Function
 
         Public Function Fill(ByVal dataSet As DataSet, ByVal tableName As String) As Integer
-            Return New SqliteDataAdapter(SelectCommand.ToSqlite()).Fill(dataSet, tableName)
+            Using command As SqliteCommand = SelectCommand.ToSqlite()
+                Return New SqliteDataAdapter(command).Fill(dataSet, tableName)
+            End Using
         End Function
     End Class
 
