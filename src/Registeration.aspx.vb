@@ -72,8 +72,11 @@ Public Class Registeration
         objCmd.Parameters.Add("@Email", TxtEmail.Text)
 
         objConn.Open()
-        objCmd.ExecuteNonQuery()
-        objConn.Close()
+        Try
+            objCmd.ExecuteNonQuery()
+        Finally
+            objConn.Close()
+        End Try
 
 
     End Sub

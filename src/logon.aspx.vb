@@ -75,23 +75,28 @@ Public Class login
         Dim tempPass As String
 
         objConn.Open()
+        Try
 
-        objCmd = New OleDbCommand("SELECT Salt, Pass FROM Users WHERE Username=@givenUsername", objConn)
-        objCmd.Parameters.Add("@givenUsername", Username)
+            objCmd = New OleDbCommand("SELECT Salt, Pass FROM Users WHERE Username=@givenUsername", objConn)
+            objCmd.Parameters.Add("@givenUsername", Username)
 
-        objDR = objCmd.ExecuteReader()
+            objDR = objCmd.ExecuteReader()
 
-        If objDR.Read() Then
+            If objDR.Read() Then
 
-            Dim tempSalt As String = objDR("Salt")
-            Dim tempHashedPass As String = objDR("Pass")
+                Dim tempSalt As String = objDR("Salt")
+                Dim tempHashedPass As String = objDR("Pass")
 
-            tempPass = FormsAuthentication.HashPasswordForStoringInConfigFile(tempSalt + Password, "SHA1")
+                tempPass = FormsAuthentication.HashPasswordForStoringInConfigFile(tempSalt + Password, "SHA1")
 
-            Return (tempHashedPass = tempPass)
-        End If
+                Return (tempHashedPass = tempPass)
+            End If
 
-        Return False
+            Return False
+        Finally
+            ' Closing the connection also closes the reader.
+            objConn.Close()
+        End Try
     End Function
 
     Sub CheckCredentials_Click(ByVal s As Object, ByVal e As EventArgs)

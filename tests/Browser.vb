@@ -144,6 +144,22 @@ Public Module Db
         End Using
     End Function
 
+    ''' <summary>How many handles other processes (the site) hold open on the database file.</summary>
+    Public Function OpenHandles(ByVal database As String) As Integer
+        Dim file = Path.GetFullPath(Path.Combine(Folder, database & ".db"))
+        Dim count = 0
+        For Each process In Directory.GetDirectories("/proc")
+            Dim id = Path.GetFileName(process)
+            If Not id.All(AddressOf Char.IsDigit) OrElse id = CStr(Environment.ProcessId) Then Continue For
+            Try
+                count += Directory.GetFiles(Path.Combine(process, "fd")).Count(Function(fd) New FileInfo(fd).LinkTarget = file)
+            Catch ex As IOException
+            Catch ex As UnauthorizedAccessException
+            End Try
+        Next
+        Return count
+    End Function
+
     Public Function Students(ByVal sql As String, ByVal ParamArray values() As Object) As List(Of String)
         Return Rows(sql, "StudentRecords", values)
     End Function

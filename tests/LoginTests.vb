@@ -31,6 +31,7 @@ Public Class LoginTests
         b.Post("TxtUserName=" & user, "TxtPassword=" & password, "BtnLogon=Log in")
         Assert.Equal("/login.aspx", b.Url.AbsolutePath)
         Assert.Equal("Invalid User name and/or password!!", b.Text("lblCheck"))
+        Assert.Equal(0, Db.OpenHandles("LoginRecords"))
     End Sub
 
     <Fact>
