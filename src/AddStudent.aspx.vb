@@ -229,7 +229,7 @@ Public Class AddStudent
     End Sub
 
     ''' <summary>
-    ''' The student is saved only if the name and ID are present, the ID passes the character test,
+    ''' The student is saved only if the name and ID are present, the ID passes the ID tests,
     ''' the phone holds seven digits, and each date is either fully chosen or fully blank. Otherwise
     ''' the form stays with the reason in lblTitle.
     ''' </summary>
@@ -242,7 +242,7 @@ Public Class AddStudent
 
         '---------------------------
         'filter the string
-        Dim myFilter As Regex = New Regex("^\s+|\s{2,}|\s+$")
+        Dim myFilter As Regex = New Regex("^\s+|\s+$|(?<=\s)\s+")
         TxtStudentID.Text = myFilter.Replace(TxtStudentID.Text, "")
         TxtFirstName.Text = myFilter.Replace(TxtFirstName.Text, "")
         TxtLastName.Text = myFilter.Replace(TxtLastName.Text, "")
@@ -283,18 +283,17 @@ Public Class AddStudent
         TxtStudentID.Text = myRegex4.Replace(TxtStudentID.Text, "")
         TxtPhoneNumber1.Text = myRegex4.Replace(TxtPhoneNumber1.Text, "")
 
-        ' Letters and punctuation reject the ID. Digits and single inner spaces pass this test.
+        ' Letters and punctuation reject the ID, and so does one without nine digits in a row.
         Dim myRegex As Regex = New Regex("[a-zA-Z/*-+_=[\\{\}\|;:'""""/?.>,<)(*&^%$#@!~`\]]")
-        If myRegex.IsMatch(TxtStudentID.Text) Then
+        If myRegex.IsMatch(TxtStudentID.Text) Or Not myRegexStudentID.IsMatch(TxtStudentID.Text) Then
             lblTitle.ForeColor = Color.Red
             lblStudentID.ForeColor = Color.Red
             lblTitle.Text = "Invaild Student ID. Please try again."
         Else
 
-            ' This passes whenever seven consecutive digits appear anywhere in the text. After the
-            ' dashes are removed above, a dash is inserted after the third character, so
-            ' "555-1234" is stored as "555-1234" again.
-            Dim myRegex2 As Regex = New Regex("\d{7,7}")
+            ' This passes only for exactly seven digits. After the dashes are removed above, a dash
+            ' is inserted after the third character, so "555-1234" is stored as "555-1234" again.
+            Dim myRegex2 As Regex = New Regex("^\d{7,7}$")
             If myRegex2.IsMatch(TxtPhoneNumber1.Text) = False Then
                 lblTitle.ForeColor = Color.Red
                 lblTitle.Text = "Invaild phone number. Please input a 7 digit number."
@@ -383,8 +382,13 @@ Public Class AddStudent
                 Try
                     myCommand.ExecuteNonQuery()
                 Catch myEx As Exception
+                    myCommand.Connection.Close()
                     lblTitle.ForeColor = Color.Red
                     lblTitle.Text = "Student ID already exist! Please double check the number."
+                    ' Any other failure leaves no student under this ID; the real error is shown then.
+                    Dim myLookup As New OleDbCommand("SELECT STU_ID FROM STUDENT WHERE STU_ID=?", myCommand.Connection)
+                    myLookup.Parameters.AddWithValue("@StudentID", TxtStudentID.Text)
+                    If New OleDbDataAdapter(myLookup).Fill(New DataSet) = 0 Then lblTitle.Text = "Sorry! An error occurred: " & Server.HtmlEncode(myEx.Message)
                     Exit Sub
                 End Try
 
@@ -441,7 +445,7 @@ Public Class AddStudent
     Private Sub Button1_Click(ByVal sender As Object, ByVal e As EventArgs)
         Dim strjscript As String
         strjscript = "<script language='javascript'> { window.close();}</script>"
-        Page.RegisterStartupScript("FocusScript", strjscript)
+        Page.RegisterStartupScript("CloseScript", strjscript)
         Page.Validate()
     End Sub
 End Class

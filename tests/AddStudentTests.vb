@@ -51,6 +51,13 @@ Public Class AddStudentTests
         b.Post(Full.Append("BtnSubmit=Save").ToArray())
         Assert.Equal("Student ID already exist! Please double check the number.", b.Text("lblTitle"))
         Assert.StartsWith("920000001|Old|Record|", Saved(920000001))
+        Assert.Equal(0, Db.OpenHandles("StudentRecords"))
+    End Sub
+
+    <Fact>
+    Public Sub OtherSaveFailureShowsItsOwnError()
+        b.Post(Full.Append("TxtStudentID=92000000100000000000").Append("BtnSubmit=Save").ToArray())
+        Assert.StartsWith("Sorry! An error occurred: ", b.Text("lblTitle"))
     End Sub
 
     <Fact>
