@@ -120,15 +120,16 @@ End Sub
         MyDataSet = New DataSet()
         MyDataAdapter.Fill(MyDataSet, "Record")
         MyDataView = MyDataSet.Tables(0).DefaultView
+        If MyDataView.Count = 0 Then Response.Redirect("ModifyStudentSelectDiff.aspx")
 
         lblModifyInfo.Text = "Modifying " & MyDataView(0).Item(1).ToString & " " & MyDataView(0).Item(2).ToString & " - " & MyDataView(0).Item(0).ToString & "."
         TxtStudentID.Text = MyDataView(0).Item(0)
         TxtFirstName.Text = MyDataView(0).Item(1)
         TxtLastName.Text = MyDataView(0).Item(2)
-        TxtGuardianName.Text = MyDataView(0).Item(7)
-        TxtAddress.Text = MyDataView(0).Item(3)
-        TxtZipCode.Text = MyDataView(0).Item(4)
-        TxtPhoneNumber1.Text = MyDataView(0).Item(5)
+        TxtGuardianName.Text = MyDataView(0).Item(7).ToString
+        TxtAddress.Text = MyDataView(0).Item(3).ToString
+        TxtZipCode.Text = MyDataView(0).Item(4).ToString
+        TxtPhoneNumber1.Text = MyDataView(0).Item(5).ToString
 
         ArrlstDay = New ArrayList
         ArrlstDay.Add("")
@@ -307,7 +308,7 @@ End Sub
             DDL_Quarinor_EntryDateDay.SelectedValue = QuarinorEntrySplit(1)
             DDL_Quarinor_EntryDateYear.SelectedValue = QuarinorEntrySplit(2)
         End If
-        If MyDataView(0).Item(9) <> "" Then
+        If MyDataView(0).Item(9).ToString <> "" Then
             DDL_Grade.SelectedValue = MyDataView(0).Item(9)
         End If
 
@@ -390,7 +391,7 @@ End Sub
         lblStudentID.ForeColor = System.Drawing.Color.Black
         lblFirstName.ForeColor = System.Drawing.Color.Black
         lblLastName.ForeColor = System.Drawing.Color.Black
-        Dim RexMatch As New System.Text.RegularExpressions.Regex("^\s+|\s{2,}|\s+$")
+        Dim RexMatch As New System.Text.RegularExpressions.Regex("^\s+|\s+$|(?<=\s)\s+")
 
         TxtStudentID.Text = RexMatch.Replace(TxtStudentID.Text, "")
         TxtFirstName.Text = RexMatch.Replace(TxtFirstName.Text, "")
@@ -428,8 +429,9 @@ End Sub
         RexReplace2 = New System.Text.RegularExpressions.Regex("-")
         TxtStudentID.Text = RexReplace2.Replace(TxtStudentID.Text, "")
         TxtPhoneNumber1.Text = RexReplace2.Replace(TxtPhoneNumber1.Text, "")
+        BooMatchStudentID = Not RexMatchStudentID.IsMatch(TxtStudentID.Text)
         RexMatchStudentID = New System.Text.RegularExpressions.Regex("[a-zA-Z/*-+_=[\\{\}\|;:'""""/?.>,<)(*&^%$#@!~`\]]")
-        BooMatchStudentID = RexMatchStudentID.IsMatch(TxtStudentID.Text)
+        BooMatchStudentID = BooMatchStudentID Or RexMatchStudentID.IsMatch(TxtStudentID.Text)
 
         If BooMatchStudentID = True Then
             lblTitle.ForeColor = System.Drawing.Color.Red
@@ -437,7 +439,7 @@ End Sub
             lblTitle.Text = "Invaild Student ID. Please try again."
             Exit Sub
         Else
-            RexMatchPhoneNumber = New System.Text.RegularExpressions.Regex("\d{7,7}")
+            RexMatchPhoneNumber = New System.Text.RegularExpressions.Regex("^\d{7,7}$")
             BooMatchPhoneNumber = RexMatchPhoneNumber.IsMatch(TxtPhoneNumber1.Text)
 
             If BooMatchPhoneNumber = False Then
@@ -521,6 +523,7 @@ End Sub
         Try
             StuDBCmd.ExecuteNonQuery()
         Catch ex As Exception
+            StuDBCmd.Connection.Close()
             lblTitle.ForeColor = System.Drawing.Color.Red
             lblTitle.Text = "Sorry! An error occurred..."
             Exit Sub

@@ -5,6 +5,7 @@ Public Class ModifyStudentTests
         Db.Student(930000001, "Cal", "Zeta", dob:="7/4/2006", grade:="11", flag:="STU_CHILD")
         Db.Student(930000002, "Dee", "Eta", active:=False)
         Db.Student(930000003, "Eve", "Aardvark")
+        Db.Students("DELETE FROM STUDENT WHERE STU_ID=930000004")
     End Sub
 
     Private Sub Open(ByVal id As String, Optional ByVal button As String = "BtnStudentRecord=Student Record")
@@ -64,6 +65,14 @@ Public Class ModifyStudentTests
         b.Post("TxtLastName=Changed", change, "BtnUpdate=Update")
         Assert.Equal(message, b.Text("lblTitle"))
         Assert.Equal("Zeta", Db.Students("SELECT STU_LNAME FROM STUDENT WHERE STU_ID=930000001").Single())
+    End Sub
+
+    <Fact>
+    Public Sub RecordWithEmptyColumnsOpens()
+        Db.Students("INSERT INTO STUDENT (STU_ID, STU_FNAME, STU_LNAME) VALUES (930000004, 'Fay', 'Null')")
+        Open("930000004")
+        Assert.Equal("Modifying Fay Null - 930000004.", b.Text("lblModifyInfo"))
+        Assert.Equal("", b.Fields()("TxtGuardianName"))
     End Sub
 
     <Fact>
