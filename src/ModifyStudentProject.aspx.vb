@@ -189,6 +189,7 @@ Public Class ModifyStudentProject
         '创建DataView作为数据源
         Dim dvRecord3 As System.Data.DataView
         dvRecord3 = dsRecord2.Tables(0).DefaultView
+        If dvRecord3.Count = 0 Then Response.Redirect("ModifyStudentSelectDiff.aspx")
 
         lblModifyInfo.Text = "Modifying " & dvRecord3(0)(1) & " " & dvRecord3(0)(2) &
                                 " - " & dvRecord3(0)(0) & "."
@@ -226,6 +227,7 @@ Public Class ModifyStudentProject
         Try
             myCommand.ExecuteNonQuery()
         Catch myerror As Exception
+            myCommand.Connection.Close()
             lblModifyGroup.ForeColor = System.Drawing.Color.Red
             lblModifyGroup.Text = "An error has occurred."
             Exit Sub
@@ -340,8 +342,15 @@ Public Class ModifyStudentProject
         Try
             myAddNwe.ExecuteNonQuery()
         Catch myerror As Exception
+            myAddNwe.Connection.Close()
             lblModifyGroup.ForeColor = System.Drawing.Color.Red
             lblModifyGroup.Text = "Student already has " & DDLCourses.SelectedValue & ". Please check the record."
+            ' Any other failure leaves no such project for the student; the real error is shown then.
+            daRecord2 = New System.Data.OleDb.OleDbDataAdapter("SELECT PROJ_ID FROM PROJECT WHERE STU_ID=? AND PROJ_ID=?", myConnection2)
+            daRecord2.SelectCommand.Parameters.AddWithValue("?", strSTU_ID)
+            daRecord2.SelectCommand.Parameters.AddWithValue("?", result(1))
+            If daRecord2.Fill(New System.Data.DataSet()) = 0 Then lblModifyGroup.Text = "An error has occurred: " & Server.HtmlEncode(myerror.Message)
+            myConnection2.Close()
             Exit Sub
         End Try
 
