@@ -64,7 +64,8 @@ Public Class Queries
     Private Sub Page_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' This runs on every load, postbacks included, which resets the title and colour before
         ' any click handler sets an error. The cookie text comes from the client, hence the HTML
-        ' encoding. If the "Track" cookie is missing, this line throws.
+        ' encoding. Without the "Track" cookie the search starts over on the search page.
+        If Request.Cookies("Track") Is Nothing Then Response.Redirect("SelectSearch.aspx")
         lblTitle.Text = "Group search within " & Server.HtmlEncode(Request.Cookies("Track")("Actvie_Inactive"))
         lblTitle.ForeColor = Color.Black
         ' The lists are filled only on first load; view state keeps them afterwards, and refilling

@@ -26,6 +26,7 @@ Public Class QueriesResult : Inherits System.Web.UI.Page
 
     Private Sub Page_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         'Put user code to initialize the page here
+        If Request.Cookies("Track") Is Nothing Or Request.Cookies("Queries") Is Nothing Then Response.Redirect("Queries.aspx")
         Dim count As Integer = Request.Cookies("Queries")("Count")
         Dim i
         Dim SortedSearchKeys As New ArrayList
@@ -74,6 +75,7 @@ Public Class QueriesResult : Inherits System.Web.UI.Page
                 sqlString += "STUDENT.STU_WORK_PROGRAM=True AND "
             End If
             If arr(0) = "Show" Then
+                If Not sqlString.EndsWith(" OR ") Then sqlString += "("
                 If arr(1) = "9th" Then
                     sqlString += "STUDENT.STU_CLASS='9'"
                 End If
@@ -86,16 +88,17 @@ Public Class QueriesResult : Inherits System.Web.UI.Page
                 If arr(1) = "12th" Then
                     sqlString += "STUDENT.STU_CLASS='12'"
                 End If
-                ' All three paths append " AND ", including when i + 1 is past the end. The regex
-                ' below strips the trailing one.
+                ' Sorting keeps the grades together: the first opens a parenthesis, each is joined to
+                ' the next grade with OR, and the last closes it with ") AND ", also when i + 1 is
+                ' past the end. The regex below strips that trailing " AND ".
                 Try
                     If SortedSearchKeys.Item(i + 1) = "Show 9th grade level" Or SortedSearchKeys.Item(i + 1) = "Show 10th grade level" Or SortedSearchKeys.Item(i + 1) = "Show 11th grade level" Or SortedSearchKeys.Item(i + 1) = "Show 12th grade level" Then
-                        sqlString += " AND "
+                        sqlString += " OR "
                     Else
-                        sqlString += " AND "
+                        sqlString += ") AND "
                     End If
                 Catch ex As Exception
-                    sqlString += " AND "
+                    sqlString += ") AND "
                 End Try
             End If
             If arr(0) = "Passed" Then
@@ -124,10 +127,10 @@ Public Class QueriesResult : Inherits System.Web.UI.Page
         If Conditions.Count > 1 Then
             sqlString += "("
             For idx = 0 To Conditions.Count - 1
-                sqlString = sqlString & Conditions.Item(idx) & " AND "
+                sqlString = sqlString & Conditions.Item(idx) & " OR "
             Next
-            ' Each condition ends with " AND " (5 characters). Removing 4 leaves a space before
-            ' the closing parenthesis.
+            ' Each joined row holds one course, so a student matches any of the courses. Removing
+            ' 4 characters drops the last " OR ".
             sqlString = sqlString.Remove(sqlString.Length - 4, 4)
             sqlString += ")"
         Else
@@ -167,7 +170,7 @@ Public Class QueriesResult : Inherits System.Web.UI.Page
     End Sub
 
     Private Sub SortCommand(ByVal source As Object, ByVal e As System.Web.UI.WebControls.DataGridSortCommandEventArgs) Handles DataGridGroup.SortCommand
-        DataGridGroup.Columns(e.CommandSource).Visible = False
+        DataGridGroup.Columns(e.CommandSource.NamingContainer.Cells.GetCellIndex(e.CommandSource.Parent)).Visible = False
     End Sub
 
     Private Sub DataGridGroup_Prerender(ByVal sender As Object, ByVal e As System.EventArgs) Handles DataGridGroup.PreRender, DataGridGroup.PreRender

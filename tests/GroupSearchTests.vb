@@ -60,6 +60,8 @@ Public Class GroupSearchTests
     <InlineData("All", "910000001", "Courses Needed>T4 Algebra")>
     <InlineData("All", "910000003", "Courses Passed>T4 Biology", "Academic Documents>Special Education")>
     <InlineData("Inactive", "", "Courses Passed>T4 Algebra")>
+    <InlineData("All", "910000001 910000002 910000003", "Courses Passed>T4 Biology", "Courses Passed>T4 Algebra")>
+    <InlineData("Inactive", "910000003", "Grade Level>Show 9th grade level", "Grade Level>Show 10th grade level")>
     Public Sub SearchFindsTheStudentsThatMatch(ByVal status As String, ByVal expected As String, ByVal ParamArray choices() As String)
         b.OpenGroupSearch(status)
         For Each choice In choices
@@ -75,6 +77,14 @@ Public Class GroupSearchTests
             Assert.Equal("The search found " & found.Count & " result(s).", b.Text("lblResult"))
             Assert.Matches("<tr[^>]*>\s*<td>&nbsp;</td><td>Student ID</td><td>First Name</td><td>Last Name</td><td>Address</td><td>Grade</td>\s*</tr>", b.Page)
         End If
+    End Sub
+
+    <Theory>
+    <InlineData("EvtaTro/Queries.aspx")>
+    <InlineData("EvtaTro/QueriesResult.aspx")>
+    Public Sub SearchPagesWithoutAChosenGroupSendToTheSearchChoice(ByVal page As String)
+        b.Get(page)
+        Assert.Equal("/EvtaTro/SelectSearch.aspx", b.Url.AbsolutePath)
     End Sub
 
     <Fact>
