@@ -40,7 +40,7 @@ Public Class AddStudent
     ''' The key "FocusScript1" differs from the "FocusScript" key used by SetFocus, so registering
     ''' one does not replace the other.
     ''' </summary>
-    Private Sub Page_I(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.PreRender
+    Private Sub Page_PreRender(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.PreRender
         Dim strJavascript As String
         strJavascript = "<script language='javascript'>" & "document.getElementById('" & TxtFirstName.ClientID & "').focus();</script>"
         Page.RegisterClientScriptBlock("FocusScript1", strJavascript)
@@ -279,9 +279,9 @@ Public Class AddStudent
         Dim myRegexStudentID As Regex = New Regex("\d{9,9}")
         ' Dashes are stripped before the ID and phone tests, so "123-45-6789" is tested and stored
         ' as "123456789".
-        Dim myRegex4 As Regex = New Regex("-")
-        TxtStudentID.Text = myRegex4.Replace(TxtStudentID.Text, "")
-        TxtPhoneNumber1.Text = myRegex4.Replace(TxtPhoneNumber1.Text, "")
+        Dim myRegexDash As Regex = New Regex("-")
+        TxtStudentID.Text = myRegexDash.Replace(TxtStudentID.Text, "")
+        TxtPhoneNumber1.Text = myRegexDash.Replace(TxtPhoneNumber1.Text, "")
 
         ' Letters and punctuation reject the ID, and so does one without nine digits in a row.
         Dim myRegex As Regex = New Regex("[a-zA-Z/*-+_=[\\{\}\|;:'""""/?.>,<)(*&^%$#@!~`\]]")
@@ -293,8 +293,8 @@ Public Class AddStudent
 
             ' This passes only for exactly seven digits. After the dashes are removed above, a dash
             ' is inserted after the third character, so "555-1234" is stored as "555-1234" again.
-            Dim myRegex2 As Regex = New Regex("^\d{7,7}$")
-            If myRegex2.IsMatch(TxtPhoneNumber1.Text) = False Then
+            Dim myRegexPhone As Regex = New Regex("^\d{7,7}$")
+            If myRegexPhone.IsMatch(TxtPhoneNumber1.Text) = False Then
                 lblTitle.ForeColor = Color.Red
                 lblTitle.Text = "Invaild phone number. Please input a 7 digit number."
                 lblPhoneNumber.ForeColor = Color.Red

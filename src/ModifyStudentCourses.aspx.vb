@@ -141,20 +141,20 @@ Public Class ModifyStudentCourses
         Student_Record_DBCommand = "SELECT CLASS.STU_ID_CLS, CLASS.CRS_ID, CLASS.CLS_DATE FROM CLASS, COURSES WHERE CLASS.CRS_ID=COURSES.CRS_ID AND CLASS.STU_ID_CLS=?"
 
         Dim myConnection As System.Data.OleDb.OleDbConnection = New System.Data.OleDb.OleDbConnection(Record_ConnectionString)
-        Dim myCommand As System.Data.OleDb.OleDbDataAdapter = New System.Data.OleDb.OleDbDataAdapter(Student_Record_DBCommand, myConnection)
-        myCommand.SelectCommand.Parameters.Add(New System.Data.OleDb.OleDbParameter("STU_ID_CLS", Val(searchkey)))
+        Dim recordAdapter As System.Data.OleDb.OleDbDataAdapter = New System.Data.OleDb.OleDbDataAdapter(Student_Record_DBCommand, myConnection)
+        recordAdapter.SelectCommand.Parameters.Add(New System.Data.OleDb.OleDbParameter("STU_ID_CLS", Val(searchkey)))
 
         Dim myConnection2 As System.Data.OleDb.OleDbConnection = New System.Data.OleDb.OleDbConnection(StuName_ConnectionString)
-        Dim myCommand2 As System.Data.OleDb.OleDbDataAdapter = New System.Data.OleDb.OleDbDataAdapter(Student_Name_DBCommand, myConnection2)
-        myCommand2.SelectCommand.Parameters.Add(New System.Data.OleDb.OleDbParameter("STU_ID", Val(searchkey)))
+        Dim studentAdapter As System.Data.OleDb.OleDbDataAdapter = New System.Data.OleDb.OleDbDataAdapter(Student_Name_DBCommand, myConnection2)
+        studentAdapter.SelectCommand.Parameters.Add(New System.Data.OleDb.OleDbParameter("STU_ID", Val(searchkey)))
 
         Dim ds2 As System.Data.DataSet = New System.Data.DataSet()
         Dim ds As System.Data.DataSet = New System.Data.DataSet()
 
-        myCommand.Fill(ds, "Record")
+        recordAdapter.Fill(ds, "Record")
         Dim recordDataView As System.Data.DataView = ds.Tables(0).DefaultView
 
-        myCommand2.Fill(ds2, "StudentName")
+        studentAdapter.Fill(ds2, "StudentName")
         Dim studentDataView As System.Data.DataView = ds2.Tables(0).DefaultView
         If studentDataView.Count = 0 Then Response.Redirect("ModifyStudentSelectDiff.aspx")
 

@@ -64,10 +64,10 @@ Public Class Modify
     Protected WithEvents TxtFirstName As System.Web.UI.WebControls.TextBox
 
 Private Sub SetFocus(ByVal ctrl As System.Web.UI.Control)
-    Dim sb As String = "<script language='javascript'>" & "document.getElementById('" & ctrl.ClientID _
+    Dim focusScript As String = "<script language='javascript'>" & "document.getElementById('" & ctrl.ClientID _
     & "').focus();</script>"
 
-    Page.RegisterStartupScript("FocusScript", sb)
+    Page.RegisterStartupScript("FocusScript", focusScript)
 End Sub
 
     Private Sub Page_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -79,9 +79,9 @@ End Sub
         BtnCourseRecord.ForeColor = System.Drawing.Color.Black
         BtnProjectRecord.ForeColor = System.Drawing.Color.Black
 
-        Dim StrUserName As String
+        Dim StrStudentID As String
         Try
-            StrUserName = Request.Cookies("Search")("SearchKey")
+            StrStudentID = Request.Cookies("Search")("SearchKey")
         Catch ex As Exception
             Response.Redirect("ModifyStudentSelectDiff.aspx")
             Exit Sub
@@ -94,9 +94,9 @@ End Sub
     End Sub
 
     Private Sub BtnStudentRecord_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BtnStudentRecord.Click
-        Dim StrUserName As String
+        Dim StrStudentID As String
         Try
-            StrUserName = Request.Cookies("Search")("SearchKey")
+            StrStudentID = Request.Cookies("Search")("SearchKey")
         Catch ex As Exception
             Response.Redirect("ModifyStudentSelectDiff.aspx")
             Exit Sub
@@ -116,7 +116,7 @@ End Sub
         StrSQL = "SELECT * FROM STUDENT WHERE STU_ID=?"
         Conn = New System.Data.OleDb.OleDbConnection(StrConnectionString)
         MyDataAdapter = New System.Data.OleDb.OleDbDataAdapter(StrSQL, Conn)
-        MyDataAdapter.SelectCommand.Parameters.Add(New System.Data.OleDb.OleDbParameter("@STU_ID", StrUserName))
+        MyDataAdapter.SelectCommand.Parameters.Add(New System.Data.OleDb.OleDbParameter("@STU_ID", StrStudentID))
         MyDataSet = New DataSet()
         MyDataAdapter.Fill(MyDataSet, "Record")
         MyDataView = MyDataSet.Tables(0).DefaultView
@@ -316,9 +316,9 @@ End Sub
     End Sub
 
     Private Sub BtnCourseRecord_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BtnCourseRecord.Click
-        Dim StrUserName As String
+        Dim StrStudentID As String
         Try
-            StrUserName = Request.Cookies("Search")("SearchKey")
+            StrStudentID = Request.Cookies("Search")("SearchKey")
         Catch ex As Exception
             Response.Redirect("ModifyStudentSelectDiff.aspx")
             Exit Sub
@@ -328,9 +328,9 @@ End Sub
     End Sub
 
     Private Sub BtnProjectRecord_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BtnProjectRecord.Click
-        Dim StrUserName As String
+        Dim StrStudentID As String
         Try
-            StrUserName = Request.Cookies("Search")("SearchKey")
+            StrStudentID = Request.Cookies("Search")("SearchKey")
         Catch ex As Exception
             Response.Redirect("ModifyStudentSelectDiff.aspx")
             Exit Sub
@@ -342,8 +342,8 @@ End Sub
     Private Sub BtnLookup_Click(ByVal sender As Object, ByVal e As System.EventArgs)
         Dim RexMatch As New System.Text.RegularExpressions.Regex("^\s+|\s{2,}|\s+$")
         TxtStudentID.Text = RexMatch.Replace(TxtStudentID.Text, "")
-        Dim RexReplace2 As New System.Text.RegularExpressions.Regex("-")
-        TxtStudentID.Text = RexReplace2.Replace(TxtStudentID.Text, "")
+        Dim RexReplaceDash As New System.Text.RegularExpressions.Regex("-")
+        TxtStudentID.Text = RexReplaceDash.Replace(TxtStudentID.Text, "")
         Try
             Dim Conn As System.Data.OleDb.OleDbConnection
             Dim DBCmd As System.Data.OleDb.OleDbCommand
@@ -422,18 +422,18 @@ End Sub
         End If
 
         Dim StrConnectionString, StrSQL As String
-        Dim RexMatchStudentID, RexMatchPhoneNumber, RexReplace2 As System.Text.RegularExpressions.Regex
-        Dim BooMatchStudentID, BooMatchPhoneNumber As Boolean
+        Dim RexMatchStudentID, RexMatchPhoneNumber, RexReplaceDash As System.Text.RegularExpressions.Regex
+        Dim BooInvalidStudentID, BooMatchPhoneNumber As Boolean
 
         RexMatchStudentID = New System.Text.RegularExpressions.Regex("\d{9,9}")
-        RexReplace2 = New System.Text.RegularExpressions.Regex("-")
-        TxtStudentID.Text = RexReplace2.Replace(TxtStudentID.Text, "")
-        TxtPhoneNumber1.Text = RexReplace2.Replace(TxtPhoneNumber1.Text, "")
-        BooMatchStudentID = Not RexMatchStudentID.IsMatch(TxtStudentID.Text)
+        RexReplaceDash = New System.Text.RegularExpressions.Regex("-")
+        TxtStudentID.Text = RexReplaceDash.Replace(TxtStudentID.Text, "")
+        TxtPhoneNumber1.Text = RexReplaceDash.Replace(TxtPhoneNumber1.Text, "")
+        BooInvalidStudentID = Not RexMatchStudentID.IsMatch(TxtStudentID.Text)
         RexMatchStudentID = New System.Text.RegularExpressions.Regex("[a-zA-Z/*-+_=[\\{\}\|;:'""""/?.>,<)(*&^%$#@!~`\]]")
-        BooMatchStudentID = BooMatchStudentID Or RexMatchStudentID.IsMatch(TxtStudentID.Text)
+        BooInvalidStudentID = BooInvalidStudentID Or RexMatchStudentID.IsMatch(TxtStudentID.Text)
 
-        If BooMatchStudentID = True Then
+        If BooInvalidStudentID = True Then
             lblTitle.ForeColor = System.Drawing.Color.Red
             lblStudentID.ForeColor = System.Drawing.Color.Red
             lblTitle.Text = "Invaild Student ID. Please try again."

@@ -60,7 +60,7 @@ Public Class ModifyStudentProject
         End If
     End Sub
 
-    Sub myDataGrid_PageChanger(ByVal Source As Object, ByVal e As DataGridPageChangedEventArgs) Handles DataGridProject.PageIndexChanged
+    Sub DataGridProject_PageIndexChanged(ByVal Source As Object, ByVal e As DataGridPageChangedEventArgs) Handles DataGridProject.PageIndexChanged
 
         '在使用此DataGrid之前设置新的当前页索引
         DataGridProject.CurrentPageIndex = e.NewPageIndex
@@ -84,13 +84,13 @@ Public Class ModifyStudentProject
         ' Check whether to show passed or failed projects only
         Dim strCon, strSQL As String
         Dim Rows As Integer
-        Dim shpmrq As String
+        Dim strPassFilter As String
 
         If CheckBoxShowPassed.Checked = True Then
-            shpmrq = "True"
+            strPassFilter = "True"
             CheckBoxShowFailed.Checked = False
         ElseIf CheckBoxShowFailed.Checked = True Then
-            shpmrq = "False"
+            strPassFilter = "False"
             CheckBoxShowPassed.Checked = False
         End If
 
@@ -108,8 +108,8 @@ Public Class ModifyStudentProject
                 "PROJECTNAME.PROJ_ID AND PROJECT.STU_ID=?"
 
 
-        If shpmrq <> "" Then
-            strSQL = strSQL & " AND PROJECT.PASS=" & shpmrq
+        If strPassFilter <> "" Then
+            strSQL = strSQL & " AND PROJECT.PASS=" & strPassFilter
         End If
 
         ' Only accept a plain column name, optionally followed by ASC or DESC
@@ -241,7 +241,7 @@ Public Class ModifyStudentProject
 
     End Sub
 
-    Private Sub DataGrid1_ItemDataBound(ByVal sender As Object, ByVal e As System.Web.UI.WebControls.DataGridItemEventArgs) Handles DataGridProject.ItemDataBound
+    Private Sub DataGridProject_ItemDataBound(ByVal sender As Object, ByVal e As System.Web.UI.WebControls.DataGridItemEventArgs) Handles DataGridProject.ItemDataBound
 
 
         If e.Item.ItemType = ListItemType.Item Or e.Item.ItemType = _
@@ -297,9 +297,9 @@ Public Class ModifyStudentProject
     Private Sub BtnAddCLS_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnAddCLS.Click
 
 
-        Dim topt As String
-        topt = DDLCourses.SelectedValue
-        Dim result As String() = Split(topt, " - ")
+        Dim strChoice As String
+        strChoice = DDLCourses.SelectedValue
+        Dim result As String() = Split(strChoice, " - ")
 
         Dim strCon As String
 
@@ -331,18 +331,18 @@ Public Class ModifyStudentProject
         strSTU_ID = Request.Cookies("Search")("SearchKey")
 
         ' 1. Create one OleDbCommand using the Connection string.
-        Dim myAddNwe As New System.Data.OleDb.OleDbCommand("INSERT INTO PROJECT ( STU_ID, PROJ_ID, PROJ_DATE )" & _
+        Dim myAddNew As New System.Data.OleDb.OleDbCommand("INSERT INTO PROJECT ( STU_ID, PROJ_ID, PROJ_DATE )" & _
                             "SELECT ? AS Expr1, ? AS Expr2, ? AS Expr3;", _
                             New System.Data.OleDb.OleDbConnection(strCon))
-        myAddNwe.Parameters.AddWithValue("?", strSTU_ID)
-        myAddNwe.Parameters.AddWithValue("?", result(1))
-        myAddNwe.Parameters.AddWithValue("?", TxtCRSDate.Text)
+        myAddNew.Parameters.AddWithValue("?", strSTU_ID)
+        myAddNew.Parameters.AddWithValue("?", result(1))
+        myAddNew.Parameters.AddWithValue("?", TxtCRSDate.Text)
 
-        myAddNwe.Connection.Open()
+        myAddNew.Connection.Open()
         Try
-            myAddNwe.ExecuteNonQuery()
+            myAddNew.ExecuteNonQuery()
         Catch myerror As Exception
-            myAddNwe.Connection.Close()
+            myAddNew.Connection.Close()
             lblModifyGroup.ForeColor = System.Drawing.Color.Red
             lblModifyGroup.Text = "Student already has " & DDLCourses.SelectedValue & ". Please check the record."
             ' Any other failure leaves no such project for the student; the real error is shown then.
@@ -354,7 +354,7 @@ Public Class ModifyStudentProject
             Exit Sub
         End Try
 
-        myAddNwe.Connection.Close()
+        myAddNew.Connection.Close()
 
         'Query the records after the new record has been added.
         myConnection2.Close()

@@ -95,7 +95,7 @@ Public Class ModifyStudentSelectDiff
 
         ' Response.Redirect ends the request, so a valid typed ID wins and the dropdown branch
         ' below never runs.
-        If TextBox() = True Then
+        If TypedStudentIDFound() = True Then
             ' The target page gets the student ID through this cookie.
             Response.Cookies("Search").Item("SearchKey") = txtStudentID.Text
             Response.Redirect("ModifyStudentInfo.aspx")
@@ -123,7 +123,7 @@ Public Class ModifyStudentSelectDiff
 
     Private Sub BtnCourseRecord_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnCourseRecord.Click
 
-        If TextBox() = True Then
+        If TypedStudentIDFound() = True Then
             Response.Cookies("Search").Item("SearchKey") = txtStudentID.Text
             Response.Redirect("ModifyStudentCourses.aspx")
         End If
@@ -147,7 +147,7 @@ Public Class ModifyStudentSelectDiff
 
     Private Sub BtnProjectRecord_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnProjectRecord.Click
 
-        If TextBox() = True Then
+        If TypedStudentIDFound() = True Then
             Response.Cookies("Search").Item("SearchKey") = txtStudentID.Text
             Response.Redirect("ModifyStudentProject.aspx")
         End If
@@ -195,9 +195,9 @@ Public Class ModifyStudentSelectDiff
     ''' matches a STUDENT row. It also writes the cleaned text back into txtStudentID and sets
     ''' lblInfo when no row is found.
     ''' </summary>
-    Function TextBox() As Boolean
-        Dim Str As System.Text.RegularExpressions.Regex
-        Dim RgxB, RgxS As System.Text.RegularExpressions.Regex
+    Function TypedStudentIDFound() As Boolean
+        Dim RgxID As System.Text.RegularExpressions.Regex
+        Dim RgxDash, RgxSpace As System.Text.RegularExpressions.Regex
 
         Dim DBConn As String
         Dim Conn As OleDb.OleDbConnection
@@ -206,22 +206,22 @@ Public Class ModifyStudentSelectDiff
         Dim DV As DataView
         Dim Cmd As String
 
-        RgxS = New System.Text.RegularExpressions.Regex("^\s+|\s{2,}|\s+$")
-        RgxB = New System.Text.RegularExpressions.Regex("-")
+        RgxSpace = New System.Text.RegularExpressions.Regex("^\s+|\s{2,}|\s+$")
+        RgxDash = New System.Text.RegularExpressions.Regex("-")
         ' Not anchored, so this checks for nine consecutive digits anywhere in the text. The
         ' database lookup decides whether the ID exists.
-        Str = New System.Text.RegularExpressions.Regex("\d{9}")
+        RgxID = New System.Text.RegularExpressions.Regex("\d{9}")
 
         ' Dashes go first, so "123-45-6789" becomes "123456789". The whitespace pass keeps a
         ' single space between characters, so "123 456 789" still fails the nine-digit check.
-        txtStudentID.Text = RgxB.Replace(txtStudentID.Text, "")
-        txtStudentID.Text = RgxS.Replace(txtStudentID.Text, "")
+        txtStudentID.Text = RgxDash.Replace(txtStudentID.Text, "")
+        txtStudentID.Text = RgxSpace.Replace(txtStudentID.Text, "")
 
         If txtStudentID.Text = "" Then
             Return False
         Else
             'Check if it matches the right number pattern
-            If Str.IsMatch(txtStudentID.Text) = False Then Return False       'Notice exits function when entry fails validation.
+            If RgxID.IsMatch(txtStudentID.Text) = False Then Return False       'Notice exits function when entry fails validation.
 
             DBConn = ConfigurationManager.AppSettings("StudentRecords")
 

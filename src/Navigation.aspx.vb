@@ -309,18 +309,18 @@ Public Class Navigation
     Private Sub AddModifyStudent_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AddModifyStudent.Click
 
         Dim Link As String
-        Dim LoginPage As String
-        LoginPage = "AddModifyStudent.aspx"
-        Link = "<script language='javascript'>window.parent.frames[2].location='" + LoginPage + "';</script>"
+        Dim StudentPage As String
+        StudentPage = "AddModifyStudent.aspx"
+        Link = "<script language='javascript'>window.parent.frames[2].location='" + StudentPage + "';</script>"
         Page.RegisterStartupScript("FrameScript", Link)
     End Sub
 
     Private Sub AddModifyProject_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AddModifyProject.Click
 
         Dim Link As String
-        Dim LoginPage As String
-        LoginPage = "ModifyStudentProject.aspx"
-        Link = "<script language='javascript'>window.parent.frames[2].location='" + LoginPage + "';</script>"
+        Dim ProjectPage As String
+        ProjectPage = "ModifyStudentProject.aspx"
+        Link = "<script language='javascript'>window.parent.frames[2].location='" + ProjectPage + "';</script>"
         Page.RegisterStartupScript("FrameScript", Link)
     End Sub
 

@@ -192,12 +192,12 @@ Public Class Queries
 
     Private Sub BtnGoogleIt_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnGoogleIt.Click
         ' This is the last index, so it is -1 for an empty list and the loops below do not run.
-        Dim lngList2 As Integer = CInt(RightListBox.Items.Count - 1)
+        Dim lngLastIndex As Integer = CInt(RightListBox.Items.Count - 1)
         Dim lngCount As Integer
         Dim blnTaks As Boolean = False
         Dim blnGradeLevel As Boolean = False
 
-        For lngCount = 0 To lngList2
+        For lngCount = 0 To lngLastIndex
             If RightListBox.Items(lngCount).ToString = "Show 9th grade level" Then
                 blnGradeLevel = True
             End If
@@ -238,18 +238,18 @@ Public Class Queries
             ' In Visual Basic an empty string compares equal to Nothing, so this is true for blank
             ' boxes. A search is allowed if either the list or one of the first two boxes has
             ' something.
-            If lngList2 = -1 And TextBoxOne.Text = Nothing And TextBoxTwo.Text = Nothing Then
+            If lngLastIndex = -1 And TextBoxOne.Text = Nothing And TextBoxTwo.Text = Nothing Then
                 lblTitle.ForeColor = Color.Red
                 lblTitle.Text = "Please select a group to search."
             Else
-                For lngCount = 0 To lngList2
+                For lngCount = 0 To lngLastIndex
                     ' Entries are stored under keys "0", "1", … in list order, so the reader must
                     ' walk them by index.
                     Response.Cookies("Queries")(CStr(lngCount)) = RightListBox.Items(lngCount).ToString
                 Next lngCount
                 ' Count holds the last index, not the number of entries. Three entries give keys 0
                 ' to 2 and Count "2". An empty list with text in a box gives "-1".
-                Response.Cookies("Queries")("Count") = CStr(lngList2)
+                Response.Cookies("Queries")("Count") = CStr(lngLastIndex)
                 ' The cookie goes out with the redirect response.
                 Response.Redirect("QueriesResult.aspx")
             End If

@@ -37,7 +37,7 @@ Public Class QueriesResult : Inherits System.Web.UI.Page
         ' Sorting fixes the order in which conditions and "?" placeholders are appended.
         SortedSearchKeys.Sort()
 
-        Dim provider As String = ConfigurationManager.AppSettings("StudentRecords")
+        Dim connectionString As String = ConfigurationManager.AppSettings("StudentRecords")
 
         Dim sqlString As String = "SELECT * FROM (STUDENT INNER JOIN CLASS ON STUDENT.STU_ID = CLASS.STU_ID_CLS) INNER JOIN COURSES ON CLASS.CRS_ID = COURSES.CRS_ID WHERE "
 
@@ -56,7 +56,7 @@ Public Class QueriesResult : Inherits System.Web.UI.Page
         Dim m As Object
         Dim idx As Integer
 
-        Dim myRegex2 As New Regex("^\s+|\s{2,}|\s+$")
+        Dim myRegexSpaces As New Regex("^\s+|\s{2,}|\s+$")
 
         For i = 0 To count
             ' Every key needs at least two space-separated words, because arr(1) is read below for
@@ -108,7 +108,7 @@ Public Class QueriesResult : Inherits System.Web.UI.Page
                 Next
                 ' This trims the edges and deletes any run of two or more spaces. For example,
                 ' "Passed Algebra II" gives " Algebra II", then "Algebra II".
-                condition = myRegex2.Replace(condition, "")
+                condition = myRegexSpaces.Replace(condition, "")
                 ' OLE DB binds "?" by position, so CourseNames must stay in the same order as
                 ' Conditions.
                 Conditions.Add(" (CLASS.PASS=True AND COURSES.CRS_NAME=?) ")
@@ -119,7 +119,7 @@ Public Class QueriesResult : Inherits System.Web.UI.Page
                 For m = 1 To arr.Length - 1
                     condition += " " + arr(m)
                 Next
-                condition = myRegex2.Replace(condition, "")
+                condition = myRegexSpaces.Replace(condition, "")
                 Conditions.Add(" (CLASS.PASS=False AND COURSES.CRS_NAME=?) ")
                 CourseNames.Add(condition)
             End If
@@ -151,7 +151,7 @@ Public Class QueriesResult : Inherits System.Web.UI.Page
         Dim myRegex As New Regex("\sAND\s$|\sOR\s$")
         sqlString = myRegex.Replace(sqlString, "")
         'Create the input for the new source.
-        Dim OleDbConnection1 As New OleDb.OleDbConnection(provider)
+        Dim OleDbConnection1 As New OleDb.OleDbConnection(connectionString)
         Dim OleDbDataAdapter1 As New OleDb.OleDbDataAdapter(sqlString, OleDbConnection1)
         Dim courseName As String
         For Each courseName In CourseNames
