@@ -24,7 +24,7 @@ Public Class AddModifyStudent
 
     Protected WithEvents Label3 As System.Web.UI.WebControls.Label
     Protected WithEvents Label2 As System.Web.UI.WebControls.Label
-    Protected WithEvents BtnReport As System.Web.UI.WebControls.Button
+    Protected WithEvents BtnModifyStudent As System.Web.UI.WebControls.Button
     Protected WithEvents BtnAddStudent As System.Web.UI.WebControls.Button
 
     Private Sub BtnAddStudent_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnAddStudent.Click
@@ -33,9 +33,8 @@ Public Class AddModifyStudent
         Response.Redirect("AddStudent.aspx")
     End Sub
 
-    Private Sub BtnReport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnReport.Click
-        ' Despite its name, this button opens the page for changing an existing student. Redirect
-        ' ends the current response here, so no code placed after it would run.
+    Private Sub BtnModifyStudent_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnModifyStudent.Click
+        ' Redirect ends the current response here, so no code placed after it would run.
         Response.Redirect("ModifyStudentInfo.aspx")
     End Sub
 

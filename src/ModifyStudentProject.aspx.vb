@@ -16,13 +16,13 @@ Public Class ModifyStudentProject
     Protected WithEvents BtnSelectDifferentStu As System.Web.UI.WebControls.Button
     Protected WithEvents lblModifyInfo As System.Web.UI.WebControls.Label
     Protected WithEvents CheckBoxShowPassed As System.Web.UI.WebControls.CheckBox
-    Protected WithEvents TxtCRSDate As System.Web.UI.WebControls.TextBox
-    Protected WithEvents lblCourse1 As System.Web.UI.WebControls.Label
-    Protected WithEvents lblCourse2 As System.Web.UI.WebControls.Label
-    Protected WithEvents lblCourse3 As System.Web.UI.WebControls.Label
-    Protected WithEvents DDLCourses As System.Web.UI.WebControls.DropDownList
-    Protected WithEvents lblDateCRS As System.Web.UI.WebControls.Label
-    Protected WithEvents BtnAddCLS As System.Web.UI.WebControls.Button
+    Protected WithEvents TxtProjDate As System.Web.UI.WebControls.TextBox
+    Protected WithEvents lblProject1 As System.Web.UI.WebControls.Label
+    Protected WithEvents lblProject2 As System.Web.UI.WebControls.Label
+    Protected WithEvents lblProject3 As System.Web.UI.WebControls.Label
+    Protected WithEvents DDLProjects As System.Web.UI.WebControls.DropDownList
+    Protected WithEvents lblDateProj As System.Web.UI.WebControls.Label
+    Protected WithEvents BtnAddProject As System.Web.UI.WebControls.Button
     Protected WithEvents CheckBoxShowFailed As System.Web.UI.WebControls.CheckBox
     Protected WithEvents SortState As System.Web.UI.WebControls.TextBox
     Protected WithEvents DataGridProject As System.Web.UI.WebControls.DataGrid
@@ -145,29 +145,29 @@ Public Class ModifyStudentProject
         DataGridProject.DataBind()
         myConnection.Close()
 
-        ' Get the course list
+        ' Get the project list
         Dim plConnection As New System.Data.OleDb.OleDbConnection(strCon)
         Dim strSQL2 As String = "SELECT PROJ_ID, PROJ_NAME FROM PROJECTNAME" & _
                                 " ORDER BY PROJ_ID"
-        Dim daCourse As New System.Data.OleDb.OleDbDataAdapter(strSQL2, plConnection)
+        Dim daProject As New System.Data.OleDb.OleDbDataAdapter(strSQL2, plConnection)
 
-        ' Fill the dataset court through the data adapter
-        Dim dsCourse As New System.Data.DataSet()
-        daCourse.Fill(dsCourse, "Record")
+        ' Fill the project dataset through the data adapter
+        Dim dsProject As New System.Data.DataSet()
+        daProject.Fill(dsProject, "Record")
 
         'Create dataview as the source
 
-        Dim dvCourse As System.Data.DataView
-        dvCourse = dsCourse.Tables(0).DefaultView
+        Dim dvProject As System.Data.DataView
+        dvProject = dsProject.Tables(0).DefaultView
 
         Rows = 0
         Dim MyList As ArrayList = New ArrayList()
-        Do Until Rows = dvCourse.Table.Rows.Count
-            MyList.Add(dvCourse(Rows)(0) & " - " & dvCourse(Rows)(1))
+        Do Until Rows = dvProject.Table.Rows.Count
+            MyList.Add(dvProject(Rows)(0) & " - " & dvProject(Rows)(1))
             Rows = Rows + 1
         Loop
-        DDLCourses.DataSource = MyList
-        DDLCourses.DataBind()
+        DDLProjects.DataSource = MyList
+        DDLProjects.DataBind()
 
         ' Connect to the database
         strCon = ConfigurationManager.AppSettings("StudentRecords")
@@ -294,11 +294,11 @@ Public Class ModifyStudentProject
         Response.Redirect("ModifyStudentCourses.aspx")
     End Sub
 
-    Private Sub BtnAddCLS_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnAddCLS.Click
+    Private Sub BtnAddProject_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnAddProject.Click
 
 
         Dim strChoice As String
-        strChoice = DDLCourses.SelectedValue
+        strChoice = DDLProjects.SelectedValue
         Dim result As String() = Split(strChoice, " - ")
 
         Dim strCon As String
@@ -336,7 +336,7 @@ Public Class ModifyStudentProject
                             New System.Data.OleDb.OleDbConnection(strCon))
         myAddNew.Parameters.AddWithValue("?", strSTU_ID)
         myAddNew.Parameters.AddWithValue("?", result(1))
-        myAddNew.Parameters.AddWithValue("?", TxtCRSDate.Text)
+        myAddNew.Parameters.AddWithValue("?", TxtProjDate.Text)
 
         myAddNew.Connection.Open()
         Try
@@ -344,7 +344,7 @@ Public Class ModifyStudentProject
         Catch myerror As Exception
             myAddNew.Connection.Close()
             lblModifyGroup.ForeColor = System.Drawing.Color.Red
-            lblModifyGroup.Text = "Student already has " & DDLCourses.SelectedValue & ". Please check the record."
+            lblModifyGroup.Text = "Student already has " & DDLProjects.SelectedValue & ". Please check the record."
             ' Any other failure leaves no such project for the student; the real error is shown then.
             daRecord2 = New System.Data.OleDb.OleDbDataAdapter("SELECT PROJ_ID FROM PROJECT WHERE STU_ID=? AND PROJ_ID=?", myConnection2)
             daRecord2.SelectCommand.Parameters.AddWithValue("?", strSTU_ID)

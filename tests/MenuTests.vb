@@ -74,7 +74,7 @@ Public Class MenuTests
 
     <Theory>
     <InlineData("BtnAddStudent=Add Student", "/EvtaTro/AddStudent.aspx")>
-    <InlineData("BtnReport=Modify Student", "/EvtaTro/ModifyStudentInfo.aspx")>
+    <InlineData("BtnModifyStudent=Modify Student", "/EvtaTro/ModifyStudentInfo.aspx")>
     Public Sub AddModifyMenuOpensTheStudentPages(ByVal button As String, ByVal page As String)
         Dim b = Browser.LoggedIn()
         Db.Student(900000001, "Menu", "Tester")

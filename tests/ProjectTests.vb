@@ -23,12 +23,12 @@ Public Class ProjectTests
     <Fact>
     Public Sub ProjectIsAddedOnceAndDeleted()
         Assert.Equal("Modifying Fay Theta - 940000001.", b.Text("lblModifyInfo"))
-        b.Post("DDLCourses=6001 - T6 Project K", "TxtCRSDate=2/2/2022", "BtnAddCLS=Add")
+        b.Post("DDLProjects=6001 - T6 Project K", "TxtProjDate=2/2/2022", "BtnAddProject=Add")
         Assert.Equal("6001", Shown())
         Assert.Contains("<td>2/2/2022</td><td>False</td><td>T6 Project K</td>", b.Page)
         Assert.Contains("return DeleteConfirm();", b.Page)
 
-        b.Post("DDLCourses=6001 - T6 Project K", "TxtCRSDate=3/3/2022", "BtnAddCLS=Add")
+        b.Post("DDLProjects=6001 - T6 Project K", "TxtProjDate=3/3/2022", "BtnAddProject=Add")
         Assert.Equal("Student already has 6001 - T6 Project K. Please check the record.", b.Text("lblModifyGroup"))
         Assert.Equal({"940000001|6001|2/2/2022|0"}, Db.Students("SELECT * FROM PROJECT WHERE STU_ID=940000001"))
 

@@ -27,13 +27,13 @@ function DeleteConfirm() { return confirm("Do you want to delete this project?")
       </asp:TemplateColumn>
     </Columns>
   </asp:DataGrid>
-  <asp:Label id="lblCourse1" runat="server" Font-Bold="True">Add a project</asp:Label><br />
-  <asp:Label id="lblCourse2" runat="server">Project:</asp:Label>
-  <asp:DropDownList id="DDLCourses" runat="server" />
-  <asp:Label id="lblDateCRS" runat="server">Date:</asp:Label>
-  <asp:TextBox id="TxtCRSDate" runat="server" Columns="10" />
-  <asp:Button id="BtnAddCLS" runat="server" Text="Add" /><br />
-  <asp:Label id="lblCourse3" runat="server">Click a column heading to sort.</asp:Label>
+  <asp:Label id="lblProject1" runat="server" Font-Bold="True">Add a project</asp:Label><br />
+  <asp:Label id="lblProject2" runat="server">Project:</asp:Label>
+  <asp:DropDownList id="DDLProjects" runat="server" />
+  <asp:Label id="lblDateProj" runat="server">Date:</asp:Label>
+  <asp:TextBox id="TxtProjDate" runat="server" Columns="10" />
+  <asp:Button id="BtnAddProject" runat="server" Text="Add" /><br />
+  <asp:Label id="lblProject3" runat="server">Click a column heading to sort.</asp:Label>
   <asp:TextBox id="SortState" runat="server" Visible="False" />
   <asp:TextBox id="SortState2" runat="server" Visible="False" />
 </form>
