@@ -307,7 +307,6 @@ Public Class AddStudent
 
                 'converting the DOB data
                 Dim DOB As String
-                Dim strDBCheckingDD_QuarinorEntryDate As String
                 ' All three parts blank leaves DOB as Nothing and skips the date. A partly filled
                 ' date is rejected and the record is not saved. The day is not checked against the
                 ' month, so 2/31/2005 is passed on as typed. The two entry dates below follow the
@@ -330,7 +329,6 @@ Public Class AddStudent
                 'converting the Quarinor_EntryDate data
                 Dim QuarinorEntryDate As String
                 If DDL_Quarinor_EntryDateDay.SelectedValue = "" And DDL_Quarinor_EntryDateMonth.SelectedValue = "" And DDL_Quarinor_EntryDateYear.SelectedValue = "" Then
-                    strDBCheckingDD_QuarinorEntryDate = strDBCheckingDD_QuarinorEntryDate
                 ElseIf DDL_Quarinor_EntryDateDay.SelectedValue <> "" And DDL_Quarinor_EntryDateMonth.SelectedValue <> "" And DDL_Quarinor_EntryDateYear.SelectedValue <> "" Then
                     lblQuarinorEntryDate.ForeColor = Color.Black
                     QuarinorEntryDate = CStr(DDL_Quarinor_EntryDateMonth.SelectedIndex) + "/" + DDL_Quarinor_EntryDateDay.SelectedValue + "/" + DDL_Quarinor_EntryDateYear.SelectedValue

@@ -103,9 +103,7 @@ End Sub
         End Try
 
         Dim ArrlstDay, ArrlstYear, ArrlstGrade As ArrayList
-        Dim StrEnterDate As String
         Dim Conn As System.Data.OleDb.OleDbConnection
-        Dim DBCmd As System.Data.OleDb.OleDbCommand
         Dim MyDataAdapter As System.Data.OleDb.OleDbDataAdapter
         Dim MyDataSet As DataSet
         Dim MyDataView As DataView
@@ -346,7 +344,6 @@ End Sub
         TxtStudentID.Text = RexReplaceDash.Replace(TxtStudentID.Text, "")
         Try
             Dim Conn As System.Data.OleDb.OleDbConnection
-            Dim DBCmd As System.Data.OleDb.OleDbCommand
             Dim MyDataAdapter As System.Data.OleDb.OleDbDataAdapter
             Dim MyDataSet As DataSet
             Dim MyDataView As DataView

@@ -136,10 +136,6 @@ Public Class ModifyStudentProject
         Dim dsRecord As New System.Data.DataSet()
         daRecord.Fill(dsRecord, "Record")
 
-        '创建DataView作为数据源
-        Dim dvRecord1 As System.Data.DataView
-        dvRecord1 = dsRecord.Tables(0).DefaultView
-
         ' Bind the record to the grid display it
         DataGridProject.DataSource = dsRecord
         DataGridProject.DataBind()
@@ -198,7 +194,7 @@ Public Class ModifyStudentProject
 
     Private Sub DataGrid_DeleteCommand(ByVal sender As Object, ByVal e As System.Web.UI.WebControls.DataGridCommandEventArgs) Handles DataGridProject.DeleteCommand
 
-        Dim ProjID As String = CType(e.Item.Cells(2).Text, String)
+        Dim ProjID As String = e.Item.Cells(2).Text
 
         Dim strCon As String
 
@@ -297,9 +293,7 @@ Public Class ModifyStudentProject
     Private Sub BtnAddProject_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnAddProject.Click
 
 
-        Dim strChoice As String
-        strChoice = DDLProjects.SelectedValue
-        Dim result As String() = Split(strChoice, " - ")
+        Dim result As String() = Split(DDLProjects.SelectedValue, " - ")
 
         Dim strCon As String
 

@@ -93,13 +93,11 @@ Public Class Navigation
         AllGrpSrchLink.Visible = False
         GrpSrchLink.Visible = False
         SpcfcSrchLink.Visible = False
-        Dim AI As String
-        AI = "Active Students"
         ' The key is spelled "Actvie_Inactive", and any page that reads it must use that exact
         ' spelling. The stored text must also match what the reader compares against, so "Active
         ' Students" cannot be reworded on its own. No expiry is set, so the cookie lasts only for
         ' the browser session.
-        Response.Cookies("Track")("Actvie_Inactive") = AI
+        Response.Cookies("Track")("Actvie_Inactive") = "Active Students"
         Dim Link As String
         Dim SearchPage As String
         SearchPage = "Queries.aspx"
@@ -119,9 +117,7 @@ Public Class Navigation
         AllGrpSrchLink.Visible = False
         GrpSrchLink.Visible = False
         SpcfcSrchLink.Visible = False
-        Dim AI As String
-        AI = "Inactive Students"
-        Response.Cookies("Track")("Actvie_Inactive") = AI
+        Response.Cookies("Track")("Actvie_Inactive") = "Inactive Students"
         Dim Link As String
         Dim SearchPage As String
 
@@ -148,9 +144,7 @@ Public Class Navigation
         AllGrpSrchLink.Visible = False
         GrpSrchLink.Visible = False
         SpcfcSrchLink.Visible = False
-        Dim AI As String
-        AI = "All Students"
-        Response.Cookies("Track")("Actvie_Inactive") = AI
+        Response.Cookies("Track")("Actvie_Inactive") = "All Students"
         Dim Link As String
         Dim SearchPage As String
 
@@ -170,9 +164,7 @@ Public Class Navigation
         AllSpcSrchLink.Visible = False
         GrpSrchLink.Visible = False
         SpcfcSrchLink.Visible = False
-        Dim AI As String
-        AI = "Active Students"
-        Response.Cookies("Track")("Actvie_Inactive") = AI
+        Response.Cookies("Track")("Actvie_Inactive") = "Active Students"
         Dim Link As String
         Dim SearchPage As String
         SearchPage = "ModifyStudentSelectDiff.aspx"
@@ -187,9 +179,7 @@ Public Class Navigation
         AllSpcSrchLink.Visible = False
         GrpSrchLink.Visible = False
         SpcfcSrchLink.Visible = False
-        Dim AI As String
-        AI = "Inactive Students"
-        Response.Cookies("Track")("Actvie_Inactive") = AI
+        Response.Cookies("Track")("Actvie_Inactive") = "Inactive Students"
         Dim Link As String
         Dim SearchPage As String
         SearchPage = "ModifyStudentSelectDiff.aspx"
@@ -204,9 +194,7 @@ Public Class Navigation
         AllSpcSrchLink.Visible = False
         GrpSrchLink.Visible = False
         SpcfcSrchLink.Visible = False
-        Dim AI As String
-        AI = "All Students"
-        Response.Cookies("Track")("Actvie_Inactive") = AI
+        Response.Cookies("Track")("Actvie_Inactive") = "All Students"
         Dim Link As String
         Dim SearchPage As String
         SearchPage = "ModifyStudentSelectDiff.aspx"

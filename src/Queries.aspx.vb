@@ -138,15 +138,10 @@ Public Class Queries
         End If
 
         If LeftListBox.SelectedValue = "Academic Documents" Then
-            Dim strTrack As String
-
-            strTrack = Request.Cookies("Track")("")
             MidListBox.Items.Add("Special Education")
             MidListBox.Items.Add("Enrolled in work program")
             MidListBox.Items.Add("Have children")
             MidListBox.Items.Add("School Nursery")
-            If strTrack = "Inactive Students" Then
-            End If
         End If
 
         If LeftListBox.SelectedValue = "TAKS" Then
@@ -192,7 +187,7 @@ Public Class Queries
 
     Private Sub BtnGoogleIt_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnGoogleIt.Click
         ' This is the last index, so it is -1 for an empty list and the loops below do not run.
-        Dim lngLastIndex As Integer = CInt(RightListBox.Items.Count - 1)
+        Dim lngLastIndex As Integer = RightListBox.Items.Count - 1
         Dim lngCount As Integer
         Dim blnTaks As Boolean = False
         Dim blnGradeLevel As Boolean = False

@@ -54,8 +54,7 @@ Public Class Search
         LinkActiveStudents.Visible = True
         LinkInactiveStudents.Visible = True
         'cookie work
-        Dim SearchType As String = "IndividualSearch"
-        Response.Cookies("Track")("TypeOneSearch") = SearchType
+        Response.Cookies("Track")("TypeOneSearch") = "IndividualSearch"
         Response.Cookies("Track").Expires = DateTime.Today.AddDays(1)
         
     End Sub
@@ -72,14 +71,12 @@ Public Class Search
         LinkActiveStudents.Visible = True
         LinkInactiveStudents.Visible = True
         'cookie work
-        Dim SearchType As String = "GroupSearch"
-        Response.Cookies("Track")("TypeOneSearch") = SearchType
+        Response.Cookies("Track")("TypeOneSearch") = "GroupSearch"
         Response.Cookies("Track").Expires = DateTime.Today.AddDays(1)
     End Sub
 
     Private Sub LinkAllStudents_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LinkAllStudents.Click
-        Dim ActiveStudents As String = "All Students"
-        Response.Cookies("Track")("Actvie_Inactive") = ActiveStudents
+        Response.Cookies("Track")("Actvie_Inactive") = "All Students"
         Response.Cookies("Track").Expires = DateTime.Today.AddDays(1)
         'now to see if we are doing a individual or group search
         If Request.Cookies("Track")("TypeOneSearch") = "IndividualSearch" Then
@@ -90,8 +87,7 @@ Public Class Search
     End Sub
 
     Private Sub LinkActiveStudents_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LinkActiveStudents.Click
-        Dim ActiveStudents As String = "Active Students"
-        Response.Cookies("Track")("Actvie_Inactive") = ActiveStudents
+        Response.Cookies("Track")("Actvie_Inactive") = "Active Students"
         Response.Cookies("Track").Expires = DateTime.Today.AddDays(1)
         'now to see if we are doing a individual or group search
         If Request.Cookies("Track")("TypeOneSearch") = "IndividualSearch" Then
@@ -102,8 +98,7 @@ Public Class Search
     End Sub
 
     Private Sub LinkInactiveStudents_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LinkInactiveStudents.Click
-        Dim ActiveStudents As String = "Inactive Students"
-        Response.Cookies("Track")("Actvie_Inactive") = ActiveStudents
+        Response.Cookies("Track")("Actvie_Inactive") = "Inactive Students"
         Response.Cookies("Track").Expires = DateTime.Today.AddDays(1)
         'now to see if we are doing a individual or group search
         If Request.Cookies("Track")("TypeOneSearch") = "IndividualSearch" Then
