@@ -62,10 +62,10 @@ Public Class ModifyStudentProject
 
     Sub DataGridProject_PageIndexChanged(ByVal Source As Object, ByVal e As DataGridPageChangedEventArgs) Handles DataGridProject.PageIndexChanged
 
-        '在使用此DataGrid之前设置新的当前页索引
+        ' Set the new current page index before the DataGrid is bound again
         DataGridProject.CurrentPageIndex = e.NewPageIndex
 
-        'BindData()方法使用连接数据库的代码并为DataGrid指定一个新的数据集
+        ' BindData() reads the database and gives the DataGrid a new data set
 
         Call BindData(SortState2.Text)
 
@@ -182,7 +182,7 @@ Public Class ModifyStudentProject
         Dim dsRecord2 As New System.Data.DataSet()
         daRecord2.Fill(dsRecord2, "Name")
 
-        '创建DataView作为数据源
+        ' Create a DataView as the data source
         Dim dvRecord3 As System.Data.DataView
         dvRecord3 = dsRecord2.Tables(0).DefaultView
         If dvRecord3.Count = 0 Then Response.Redirect("ModifyStudentSelectDiff.aspx")
@@ -204,22 +204,22 @@ Public Class ModifyStudentProject
         Dim strSTU_ID As String
         strSTU_ID = Request.Cookies("Search")("SearchKey")
 
-        ' 1. 创建 OleDbConnection，用已有的连接字符串插入新记录
+        ' Create an OleDbConnection with the connection string
         Dim MyConnection As New System.Data.OleDb.OleDbConnection(strCon)
 
-        '2. 创建删除记录命令的文字
+        ' The text of the delete command
         Dim strSQL As String = "DELETE * FROM PROJECT WHERE STU_ID=? AND " & _
                                     "PROJ_ID=?"
 
-        '3. 创建命令对象
+        ' Create the command object
         Dim myCommand As New System.Data.OleDb.OleDbCommand(strSQL, MyConnection)
         myCommand.Parameters.AddWithValue("?", strSTU_ID)
         myCommand.Parameters.AddWithValue("?", ProjID)
 
-        '4. 打开数据库连接
+        ' Open the database connection
         myCommand.Connection.Open()
 
-        '5. 运行查询，删除该记录
+        ' Run the query, deleting the record
         Try
             myCommand.ExecuteNonQuery()
         Catch myerror As Exception
@@ -229,7 +229,7 @@ Public Class ModifyStudentProject
             Exit Sub
         End Try
 
-        '6. 关闭数据库连接
+        ' Close the database connection
         myCommand.Connection.Close()
 
         Call BindData(SortState2.Text)
@@ -315,7 +315,7 @@ Public Class ModifyStudentProject
         myConnection2.Open()
         daRecord2.Fill(dsRecord2, "ID")
 
-        '创建DataView作为数据源
+        ' Create a DataView as the data source
         Dim dvRecord2 As System.Data.DataView
         dvRecord2 = dsRecord2.Tables(0).DefaultView
         result(1) = dvRecord2(0)(0)
@@ -324,7 +324,7 @@ Public Class ModifyStudentProject
         Dim strSTU_ID As String
         strSTU_ID = Request.Cookies("Search")("SearchKey")
 
-        ' 1. Create one OleDbCommand using the Connection string.
+        ' Create one OleDbCommand using the connection string.
         Dim myAddNew As New System.Data.OleDb.OleDbCommand("INSERT INTO PROJECT ( STU_ID, PROJ_ID, PROJ_DATE )" & _
                             "SELECT ? AS Expr1, ? AS Expr2, ? AS Expr3;", _
                             New System.Data.OleDb.OleDbConnection(strCon))
