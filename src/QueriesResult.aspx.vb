@@ -173,7 +173,7 @@ Public Class QueriesResult : Inherits System.Web.UI.Page
         DataGridGroup.Columns(e.CommandSource.NamingContainer.Cells.GetCellIndex(e.CommandSource.Parent)).Visible = False
     End Sub
 
-    Private Sub DataGridGroup_Prerender(ByVal sender As Object, ByVal e As System.EventArgs) Handles DataGridGroup.PreRender, DataGridGroup.PreRender
+    Private Sub DataGridGroup_Prerender(ByVal sender As Object, ByVal e As System.EventArgs) Handles DataGridGroup.PreRender
         'DataGridGroup will prerender only when it is visible.
         If DataGridGroup.Items.Count < 1 Then
             lblResult.Text = "Sorry, the search found no result, please try again."
